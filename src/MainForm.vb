@@ -27,6 +27,7 @@ Public Class MainForm
     Dim ResultParamMatrix(10, 1000000) As Double
     Dim ObjValue(1000000) As Double
     Private Sub MainForm_Load(sender As Object, e As EventArgs) Handles MyBase.Load
+        m_MainForm = Me
 
         DesignModelGrid()
 

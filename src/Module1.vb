@@ -98,6 +98,11 @@ Module Module1
     Public calisol(15) As Double
 
     Public RememberMyLastPath As String
+    ''' <summary>
+    ''' The running main and result windows; DataBase tells by its owner which one opened it.
+    ''' </summary>
+    Public m_MainForm As MainForm
+    Public m_Result As Result
     '========================================================'
     'This Section contains generel functions used in the program'
     '========================================================'

@@ -3,6 +3,8 @@ Public Class StartForm
 
     Private Sub StartButton_Click(sender As Object, e As EventArgs) Handles StartButton.Click
         MainForm.Show()
+        ' MainForm becomes the main form, so closing it ends the program.
+        My.Application.ApplicationContext.MainForm = MainForm
         Me.Hide()
     End Sub
 

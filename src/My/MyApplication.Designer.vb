@@ -13,7 +13,7 @@ Namespace My
         
         <Global.System.Diagnostics.DebuggerStepThroughAttribute()>  _
         Protected Overrides Sub OnCreateMainForm()
-            Me.MainForm = Global.SorpKinAnalysis.MainForm
+            Me.MainForm = Global.SorpKinAnalysis.StartForm
         End Sub
     End Class
 End Namespace
