@@ -1422,22 +1422,22 @@ Module Module1
 
         cinv = InverseMatrix(c1, dim_c + 1)                     'Inverse calculation by modified Gauss-Solution'
 
-        Dim messarea(num_exp * 2) As Double
-        Dim Error_ref(num_exp * 2) As Double
-        Dim Time(num_exp * 2) As Double
+        Dim messarea(2 * (num_exp + 1)) As Double
+        Dim Error_ref(2 * (num_exp + 1)) As Double
+        Dim Time(2 * (num_exp + 1)) As Double
         Dim nofact As Integer
 
-        nofact = num_exp * 2
+        nofact = 2 * (num_exp + 1)
 
         For i = 0 To num_exp
             Time(i) = exp_time(i)
-            Time(num_exp + i) = exp_time(i)
+            Time(num_exp + i + 1) = exp_time(i)
 
             'The the weight is inserted in the error etimation
             messarea(i) = Math.Sqrt(mas_weights(i)) * exp_mas(i)
-            messarea(num_exp + i) = Math.Sqrt(liq_weights(i)) * exp_liq(i)
+            messarea(num_exp + i + 1) = Math.Sqrt(liq_weights(i)) * exp_liq(i)
             Error_ref(i) = Math.Sqrt(mas_weights(i)) * exp_cal_mas(i)
-            Error_ref(num_exp + i) = Math.Sqrt(liq_weights(i)) * exp_cal_liq(i)
+            Error_ref(num_exp + i + 1) = Math.Sqrt(liq_weights(i)) * exp_cal_liq(i)
         Next
 
         c = 0

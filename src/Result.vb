@@ -11,7 +11,8 @@ Public Class Result
         Array.Copy(calisol, 2, fitted, 0, NumParam)
         function1_fvec(fitted, New Double(1) {}, Nothing)
 
-        ReportRichTextBox.Text = WriteReport().ToString
+        ' Table rows in the report end with a carriage return alone; each becomes a line break.
+        ReportRichTextBox.Text = WriteReport().Replace(vbCrLf, vbLf).Replace(vbCr, vbLf).ToString
     End Sub
 
     Private Sub SaveButton_Click(sender As Object, e As EventArgs) Handles SaveButton.Click
