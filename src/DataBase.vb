@@ -53,8 +53,6 @@ Public Class DataBase
         'Verbindung zur SQL Datenbank herstellen
         SQLConnexi = New SQLite.SQLiteConnection("Data Source=" + dbsource)
 
-        ParamDataGrid.DataSource = myBindingSource
-
         'Daten aus der DB in eine Tabelle laden, welche in BindingSource geladen wird:
         SQLCmd = New SQLiteCommand
         myData = New DataTable
@@ -115,6 +113,8 @@ Public Class DataBase
         DesignListview(ParametersListView) 'Assign custom font and colors to ListView
 
         myBindingSource.DataSource = myData
+        ' The grid is bound once its source holds the table; bound earlier, it stays empty under Mono.
+        ParamDataGrid.DataSource = myBindingSource
 
         If Owner Is m_Result Then
             ParamDataGrid.Visible = True

@@ -21,8 +21,6 @@ Public Class StartTests
                    UI.Start()
                    Dim used = dbsource
                    UI.CloseAll()
-        ' Earlier tests left their main window in the application context; the program runs once.
-        My.Application.ApplicationContext.MainForm = Nothing
                    File.WriteAllText(used, "in use")
                    My.Forms.StartForm.Show()
                    Assert.Equal("in use", File.ReadAllText(used))

@@ -74,4 +74,18 @@ Friend Module UI
             action()
         End Using
     End Sub
+
+    ''' <summary>Runs action while a timer types target into the file dialog and clicks Save.</summary>
+    Sub SaveAs(dialog As FileDialog, target As String, action As Action)
+        Dim field = Function(name As String) GetType(FileDialog).GetField(name, BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(dialog)
+        Using typist As New Windows.Forms.Timer With {.Interval = 100}
+            AddHandler typist.Tick, Sub()
+                                        typist.Stop()
+                                        CType(field("fileNameComboBox"), ComboBox).Text = target
+                                        CType(field("openSaveButton"), Button).PerformClick()
+                                    End Sub
+            typist.Start()
+            action()
+        End Using
+    End Sub
 End Module
