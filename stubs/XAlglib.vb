@@ -23,7 +23,7 @@ Public Class XAlglib
     Public Class minlmsettings
         Public m As Integer
         Public x(), bndl(), bndu() As Double
-        Public diffstep, epsg, epsf, epsx As Double
+        Public epsg, epsf, epsx As Double
         Public maxits, iterationscount, terminationtype As Integer
     End Class
 
@@ -37,7 +37,6 @@ Public Class XAlglib
         With state.csobj.innerobj
             .m = m
             .x = CType(x.Clone(), Double())
-            .diffstep = diffstep
             .bndl = x.Select(Function(v) Double.NegativeInfinity).ToArray()
             .bndu = x.Select(Function(v) Double.PositiveInfinity).ToArray()
         End With
@@ -60,7 +59,6 @@ Public Class XAlglib
 
     Public Shared Sub minlmoptimize(state As minlmstate, fvec As ndimensional_fvec, rep As ndimensional_rep, obj As Object)
         Dim s = state.csobj.innerobj
-        If s.maxits = 0 Then minlmsetcond(state, 0, 0, 0, 0)
         Dim n = s.x.Length
         If Enumerable.Range(0, n).Any(Function(i) s.bndl(i) > s.bndu(i)) Then
             s.terminationtype = -3
