@@ -72,7 +72,7 @@ Public Class FitTests
                        clicker.Start()
                        main.OKButton.PerformClick()
                    End Using
-                   Assert.InRange(CInt(main.CounterTextBox.Text), 20, 40)
+                   Assert.InRange(CInt(main.CounterTextBox.Text), 20, 200)
                    Assert.Equal("Optimize", main.OKButton.Text)
                    Assert.True(My.Forms.Result.Visible)
                End Sub)

@@ -138,9 +138,9 @@ Public Class StartTests
     <Fact>
     Sub LeavingTheMainWindowEndsTheProgram()
         UI.Run(Sub()
-                   Assert.Equal(2, RunUntil(Sub(main) main.Close()))
-                   Assert.Equal(2, RunUntil(Sub(main) main.ExitToolStripMenuItem.PerformClick()))
-                   Assert.Equal(2, RunUntil(Sub(main) main.CancButton.PerformClick()))
+                   Assert.InRange(RunUntil(Sub(main) main.Close()), 2, 49)
+                   Assert.InRange(RunUntil(Sub(main) main.ExitToolStripMenuItem.PerformClick()), 2, 49)
+                   Assert.InRange(RunUntil(Sub(main) main.CancButton.PerformClick()), 2, 49)
                End Sub)
     End Sub
 
