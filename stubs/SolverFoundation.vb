@@ -33,8 +33,8 @@ Namespace Global.Microsoft.SolverFoundation.Solvers
         Public Shared Function Solve(f As Func(Of Double(), Double), start() As Double, lower() As Double, upper() As Double) As Services.INonlinearSolution
             Dim clamp = Function(x As Vector(Of Double)) Enumerable.Range(0, x.Count).Select(Function(i) Math.Min(Math.Max(x(i), lower(i)), upper(i))).ToArray()
             Dim objective = ObjectiveFunction.Value(Function(x) f(clamp(x)))
-            ' The first simplex reaches a tenth of each parameter's range.
-            Dim perturbation = Vector(Of Double).Build.Dense(start.Length, Function(i) 0.1 * (upper(i) - lower(i)))
+            ' The first simplex reaches a tenth of each start value, or of the range where the start is 0.
+            Dim perturbation = Vector(Of Double).Build.Dense(start.Length, Function(i) 0.1 * If(start(i) = 0, upper(i) - lower(i), Math.Abs(start(i))))
             Dim result = NelderMeadSimplex.Minimum(objective, Vector(Of Double).Build.DenseOfArray(start), perturbation, 0.00000001, 100000)
             Return New NelderMeadSolver(result, clamp(result.MinimizingPoint))
         End Function

@@ -1,7 +1,7 @@
 Public Class FitTests
 
     ''' <summary>Measurement days, one replicate among them.</summary>
-    Friend Shared ReadOnly Days() As Double = {0, 1, 2, 3, 5, 7, 10, 14, 14, 21, 28, 35, 42}
+    Friend Shared ReadOnly Days() As Double = {0, 1, 2, 3, 5, 7, 14, 14, 21, 28, 42, 56, 70}
 
     ''' <summary>
     ''' Fills the data grid with what the model gives for the parameters in the grid, then sets the
@@ -32,7 +32,7 @@ Public Class FitTests
     Sub OptimizeFindsTheParametersThatMadeTheData()
         UI.Run(Sub()
                    Dim main = UI.Start()
-                   EnterModelData(main, 1.2, 1.5, 0.7, 1.4, 0.8)
+                   EnterModelData(main, 0.9, 2.5, 2.4, 2.5, 2)
                    Dim expected = Truth()
                    main.OKButton.PerformClick()
                    For i = 0 To 10

@@ -33,10 +33,10 @@ Public Class ResultTests
                    Assert.Equal(2, lines.Count(Function(l) l.StartsWith("k_des" + vbTab + Stil(calisol(11), 6) + vbTab)))
                    Assert.Contains("Coeff. of Det. (R²)" + vbTab + "1.000000", report)
                    ' Predicted at the fitted values, so the last mass is measured within rounding.
-                   Assert.Contains(Stil(42, 3) + vbTab + Stil(exp_mas(12), 6) + vbTab + Stil(exp_mas(12), 6), report)
+                   Assert.Contains(Stil(70, 3) + vbTab + Stil(exp_mas(12), 6) + vbTab + Stil(exp_mas(12), 6), report)
                    Dim daily = Array.IndexOf(lines, "Time (days)" + vbTab + "Total mass (µg)" + vbTab + "Conc liq. phase (µg/mL)" + vbTab + "App. sorp. coeff. (mL/g)")
-                   Assert.StartsWith(Stil(42, 6), lines(daily + 43))
-                   Assert.Equal("", lines(daily + 44))
+                   Assert.StartsWith(Stil(70, 6), lines(daily + 71))
+                   Assert.Equal("", lines(daily + 72))
                    ' One-sided P(T > 2) with 10 degrees of freedom
                    Assert.Equal(0.0367, PerformTtest(2, 1, 10), 4)
                End Sub)
