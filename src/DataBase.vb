@@ -30,6 +30,9 @@ Public Class DataBase
             SQLConnexi.Dispose()
         Catch ex As Exception
             MsgBox(ex.ToString)
+            ' Without the table nothing below can be built, so the window closes.
+            Me.Close()
+            Exit Sub
         End Try
 
         'Spaltenköpfe der Datenbank bestimmen
@@ -74,6 +77,9 @@ Public Class DataBase
             SQLConnexi.Dispose()
         Catch ex As Exception
             MsgBox(ex.ToString)
+            ' Without the table nothing below can be built, so the window closes.
+            Me.Close()
+            Exit Sub
         End Try
 
         '#########################  Parameter Data Base #############################
@@ -173,8 +179,7 @@ Public Class DataBase
         Select Case True
             Case Owner Is m_Result
 
-                SaveParam()
-                Me.Close()
+                If SaveParam() Then Me.Close()
             Case Owner Is m_MainForm
 
                 ' With no set ticked, or more than one, the window stays open.
@@ -206,7 +211,10 @@ Public Class DataBase
         Next
     End Sub
 
-    Sub SaveParam()
+    ''' <summary>
+    ''' True when the changes are saved; after a failure OK leaves the window open with them.
+    ''' </summary>
+    Function SaveParam() As Boolean
         'Datenbank verbinden
         Dim SQLConnexi As New SQLite.SQLiteConnection("Data Source=" + dbsource)
         Dim myBindingSource As BindingSource
@@ -219,18 +227,20 @@ Public Class DataBase
             ' The builder must exist before Update, because it supplies the insert and update
             ' commands the adapter otherwise lacks.
             Dim objSqlCmdBuilder As New SQLiteCommandBuilder(SQLAdapt)
-            myBindingSource.EndEdit()
+            Me.myBindingSource.EndEdit()
             SQLAdapt.Update(myData)
             MsgBox("All changes saved.")
+            SaveParam = True
         Catch ex As Exception
             MsgBox(ex.ToString)
         End Try
+        SQLConnexi.Dispose()
         ' This runs whether or not the save failed, and sets the cells styled italic at load back
         ' to regular.
         For i = 0 To ParamDataGrid.ColumnCount - 1
             ParamDataGrid(i, ParamDataGrid.RowCount - 1).Style.Font = New Drawing.Font("Arial", 10, FontStyle.Regular)
         Next
-    End Sub
+    End Function
 
 
 End Class

@@ -20,6 +20,11 @@ Public Class MainForm
     ''' </summary>
     Dim stoppen As Boolean = False
     ''' <summary>
+    ''' The lowest objective that ObjFunc met in the running fit, and its point.
+    ''' </summary>
+    Dim BestObj As Double
+    Dim BestX() As Double
+    ''' <summary>
     ''' Each matrix holds 11 × 1,000,001 doubles, about 88 MB, and is allocated when the form is
     ''' created. The parameter index runs 0 to 10 and the run index 0 to 1,000,000.
     ''' </summary>
@@ -113,12 +118,12 @@ Public Class MainForm
             Da.SelectCommand = CmdQuery
             Da.Fill(DtTable)
 
+        Catch ex As Exception
+            MsgBox(ex.ToString)
+        Finally
             CmdQuery.Dispose()
             ConnSql.Close()
             ConnSql.Dispose()
-
-        Catch ex As Exception
-            MsgBox(ex.ToString)
         End Try
 
         Dim NumRows As Integer = 0
@@ -324,7 +329,7 @@ Public Class MainForm
         End If
 
         ' Caption and flag are restored even after a stop, so the next click starts a new run.
-        OKButton.Text = "Optimize"
+        OKButton.Text = If(calibration, "Optimize", "Validate")
         stoppen = False
 
         Result.Show()
@@ -627,7 +632,7 @@ Public Class MainForm
             Dim RowsCount As Integer = Dgv.Rows.Count
             For j As Integer = 0 To inputCells.Length - 1
 
-                If i <= RowsCount - 1 AndAlso j + 1 <= columnCount Then
+                If i <= RowsCount - 1 AndAlso startCellColumnIndex + j + 1 <= columnCount Then
 
                     ' The test is made on the current cell, not on the target cell, and after the
                     ' first value the current cell is upperLeftCell. Check-box cells have a
@@ -918,6 +923,7 @@ Public Class MainForm
         ' must also come after SaveExpData because they are sized by num_exp.
         CalculateWeights()
 
+        BestObj = Double.MaxValue
         solution = NelderMeadSolver.Solve(AddressOf ObjFunc, Stval, bndl, bndu)
 
         sbcalidetails.AppendLine("Input")
@@ -930,11 +936,12 @@ Public Class MainForm
         calisol(0) = solution.Result
 
         ' GetSolutionValue(0) is read as the objective. Variables are read back as 1 to NumParam
-        ' into calisol(2) to calisol(NumParam + 1).
-        calisol(1) = solution.GetSolutionValue(0) 'function value
+        ' into calisol(2) to calisol(NumParam + 1). After a stop the solver ended on the
+        ' Double.MinValue that ObjFunc returned, so the best point evaluated before it stands.
+        calisol(1) = If(stoppen, BestObj, solution.GetSolutionValue(0)) 'function value
 
         For i = 2 To NumParam + 1
-            calisol(i) = solution.GetValue(i - 1)
+            calisol(i) = If(stoppen, BestX(i - 2), solution.GetValue(i - 1))
         Next
 
     End Sub
@@ -1054,6 +1061,11 @@ Public Class MainForm
             Obj += liq_weights(j) * (exp_liq(j) - exp_cal_liq(j)) ^ 2
 
         Next
+
+        If Obj < BestObj Then
+            BestObj = Obj
+            BestX = x.Clone()
+        End If
 
         ' CounterTextBox must hold an integer string. It is reset to "0" before the fit loop.
         CounterTextBox.Text = (CInt(CounterTextBox.Text) + 1).ToString

@@ -43,12 +43,12 @@ Public Class ReleaseForm
          cmd = New SQLiteCommand("SELECT Date, Version, Note FROM Version", dbcon)
          SDA.SelectCommand = cmd
          SDA.Fill(dt)
+      Catch ex As Exception
+         MsgBox(ex.ToString)
+      Finally
          cmd.Dispose()
          dbcon.Close()
          dbcon.Dispose()
-
-      Catch ex As Exception
-         MsgBox(ex.ToString)
       End Try
 
       For Each Row In dt.Rows

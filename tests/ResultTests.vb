@@ -72,14 +72,26 @@ Public Class ResultTests
     Sub DataBaseStoresTheFittedSet()
         UI.Run(Sub()
                    Fit()
+                   ' Two sets with one comment break this index, so the first OK fails.
+                   Query("CREATE UNIQUE INDEX OneComment ON ParamDataBase(Comment)")
                    My.Forms.Result.DataBaseButton.PerformClick()
                    Dim db = My.Forms.DataBase
-                   db.ParamDataGrid.CurrentCell = db.ParamDataGrid("Comment", 1)
-                   db.ParamDataGrid.BeginEdit(False)
-                   db.ParamDataGrid.EditingControl.Text = "fitted"
-                   db.ParamDataGrid.EndEdit()
+                   Dim typeComment = Sub(comment As String)
+                                         db.ParamDataGrid.CurrentCell = db.ParamDataGrid("Comment", 1)
+                                         ' The row stays in edit, as the .NET grid leaves it; Mono's grid opens no row edit.
+                                         CType(db.ParamDataGrid.CurrentRow.DataBoundItem, DataRowView).BeginEdit()
+                                         db.ParamDataGrid.BeginEdit(False)
+                                         db.ParamDataGrid.EditingControl.Text = comment
+                                         db.ParamDataGrid.CommitEdit(DataGridViewDataErrorContexts.Commit)
+                                     End Sub
+                   typeComment(CStr(Query("SELECT Comment FROM ParamDataBase")))
                    UI.Answer(Sub() db.OKButton.PerformClick())
-                   Assert.Equal({"All changes saved."}, UI.Messages)
+                   Assert.Contains("UNIQUE", UI.Messages.Single())
+                   Assert.False(db.IsDisposed)
+                   typeComment("fitted")
+                   UI.Answer(Sub() db.OKButton.PerformClick())
+                   Assert.Equal("All changes saved.", UI.Messages.Last())
+                   Assert.True(db.IsDisposed)
                    Assert.Equal(2L, Query("SELECT COUNT(*) FROM ParamDataBase"))
                    Assert.Equal("fitted", Query("SELECT Comment FROM ParamDataBase WHERE rowid = 2"))
                    Assert.Equal(calisol(9), CDbl(Query("SELECT KOC_EQ FROM ParamDataBase WHERE rowid = 2")), 9)
@@ -105,6 +117,13 @@ Public Class ResultTests
                    db.OKButton.PerformClick()
                    Assert.Equal("100", main.ParameterDataGridView("Val", 7).Value)
                    Assert.True(db.IsDisposed)
+                   ' Without its table the window tells why and closes, and the program goes on.
+                   Query("ALTER TABLE ParamDataBase RENAME TO Elsewhere")
+                   db = My.Forms.DataBase
+                   UI.Answer(Sub() main.DataBaseButton.PerformClick())
+                   Assert.Contains("no such table", UI.Messages.Last())
+                   Assert.True(db.IsDisposed)
+                   Assert.True(main.Visible)
                End Sub)
     End Sub
 

@@ -94,6 +94,12 @@ Public Class StartTests
                    Assert.Equal("100", main.ExpDataDGV("Mas", 0).Value)
                    Assert.Equal("7", main.ExpDataDGV("Time", 1).Value)
                    Assert.Equal("2", main.ExpDataDGV("Liq", 1).Value)
+                   ' From the second column on, values past the last column are left out.
+                   main.ExpDataDGV.CurrentCell = main.ExpDataDGV(1, 0)
+                   Clipboard.SetText("95" + vbTab + "3" + vbTab + "9" + vbCrLf)
+                   main.PasteToolStripMenuItem.PerformClick()
+                   Assert.Equal("95", main.ExpDataDGV("Mas", 0).Value)
+                   Assert.Equal("3", main.ExpDataDGV("Liq", 0).Value)
                End Sub)
     End Sub
 
