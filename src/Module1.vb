@@ -295,8 +295,9 @@ Module Module1
     Public Sub CalculateFunctionValue(ByVal p() As Double)
 
         ' Runs the model with the eleven values in p (M_0, M_sol, V_sol, V_add, cont_OC, c_LR,
-        ' ExpFre, KOC_EQ, f_NEQ, k_des, rate) and then restores the globals. Only the simulation
-        ' output arrays keep the effect. p needs at least 11 entries.
+        ' ExpFre, KOC_EQ, f_NEQ, k_des, rate) and then restores the globals. The rate goes in as
+        ' the DT50ref that RunModel turns back into it. Only the simulation output arrays, and
+        ' CofRatTra until the next run, keep the effect. p needs at least 11 entries.
         Dim backup(10) As Double
 
         backup(0) = MasIni
@@ -309,7 +310,7 @@ Module Module1
         backup(7) = KomEql
         backup(8) = FacSorNeqEql
         backup(9) = CofRatDes
-        backup(10) = CofRatTra
+        backup(10) = DT50ref
 
         MasIni = p(0)
         MasSol = p(1)
@@ -321,7 +322,7 @@ Module Module1
         KomEql = p(7)
         FacSorNeqEql = p(8)
         CofRatDes = p(9)
-        CofRatTra = p(10)
+        DT50ref = ArrheniusFactor(Tref) * Log(2) / p(10)
 
         Call RunModel()
 
@@ -335,7 +336,7 @@ Module Module1
         KomEql = backup(7)
         FacSorNeqEql = backup(8)
         CofRatDes = backup(9)
-        CofRatTra = backup(10)
+        DT50ref = backup(10)
 
     End Sub
     Public Function alog(ByVal n, ByVal a)
@@ -763,7 +764,8 @@ Module Module1
 
         ' Values whose remainder modulo 10 exceeds 1 are rounded to an integer, e.g. 21.3 gives
         ' 21. Others are rounded to two significant figures, e.g. 0.0456 gives 3 decimals and
-        ' 0.046. The decimals are limited to 0..15.
+        ' 0.046. The decimals are limited to 0..15. A negative value is rounded as its magnitude
+        ' and keeps its sign.
         Dim anz As Integer
 
         If (Val Mod 10) > 1 Then
@@ -772,7 +774,7 @@ Module Module1
         ElseIf Val = 0 Then
             Return 0
         Else
-            If Val < 0 Then Val = -Val
+            If Val < 0 Then Return -Runden(-Val)
             anz = CInt(((-Math.Floor(Math.Log10(Val))) + 1))
             If anz < 0 Then anz = 0
             If anz > 15 Then anz = 15
@@ -937,10 +939,11 @@ Module Module1
 
         Range = Paramval / SE
         If Range < 20 And Range > 0 Then
-            ' CInt rounds to the nearest row. Example: t = 2.347 reads rows 235 and 236.
-            Prob1 = tTable(CInt(Range * 100), DF)
-            Prob2 = tTable(CInt(Range * 100) + 1, DF)
-            Prob = Prob1 + (Prob2 - Prob1) * (Range - CInt((Range)))
+            ' Int takes the row at or below t, and the rest of t * 100 weighs the next row.
+            ' Example: t = 2.347 reads rows 234 and 235 and takes 0.7 of the step between them.
+            Prob1 = tTable(Int(Range * 100), DF)
+            Prob2 = tTable(Int(Range * 100) + 1, DF)
+            Prob = Prob1 + (Prob2 - Prob1) * (Range * 100 - Int(Range * 100))
 
         Else
             If Range > 0 Then
@@ -965,7 +968,7 @@ Module Module1
         Dim R As Double = 8.31432                       'in J (mol K)
         Dim ExpT As Double = 0
 
-        ExpT = Math.Exp(-(Ea / R) * ((1 / T1) - (1 / TRef)))
+        ExpT = Math.Exp(-(Ea * 1000 / R) * ((1 / T1) - (1 / TRef)))
 
         ArrheniusFactor = ExpT
 
@@ -1005,7 +1008,7 @@ Module Module1
                 For j As Integer = (i + 1) To (dimMatrix - 1)
                     If MatrixX(j, i) <> 0 Then
                         SwapLine(MatrixX, (2 * dimMatrix - 1), i, j)
-                        i = dimMatrix - 1
+                        Exit For
                     End If
                 Next
 

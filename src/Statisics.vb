@@ -559,14 +559,14 @@ Public Class Statisics
         Dim temp(NumberValue) As Double
         Dim NumberReplicate_temp As Integer
 
-        For i = 1 To NumberValue - 1
+        For i = 0 To NumberValue - 1
             temp(i) = ObservedValue(i)
         Next
 
         NumberReplicate_temp = 0 'Wie viele Replikate?
 
-        For i = 1 To NumberValue - 1
-            For j = i + 1 To NumberValue
+        For i = 0 To NumberValue - 1
+            For j = i + 1 To NumberValue - 1
                 If TimeDataValue(i) = TimeDataValue(j) Then
                     ' Each point sharing a time with an earlier one adds one replicate. Setting it
                     ' to -1 keeps it from being counted again when the loop reaches it as i, and
@@ -588,14 +588,14 @@ Public Class Statisics
         Dim temp(NumberValue) As Double
         Dim NumberReplicate_temp As Integer
 
-        For i = 1 To NumberValue - 1
+        For i = 0 To NumberValue - 1
             temp(i) = ObservedValue(i)
         Next
 
         NumberReplicate_temp = 0 'Wie viele Replikate?
 
-        For i = 1 To NumberValue - 1
-            For j = i + 1 To NumberValue
+        For i = 0 To NumberValue - 1
+            For j = i + 1 To NumberValue - 1
                 If TimeDataValue(i) = TimeDataValue(j) Then
                     If (temp(i) >= 0) And (temp(j) >= 0) Then
                         NumberReplicate_temp = NumberReplicate_temp + 1

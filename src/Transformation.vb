@@ -7,11 +7,11 @@ Public Class Transformation
     Private Sub CalButton_Click(sender As Object, e As EventArgs) Handles CalButton.Click
         Dim Tref As Double = 0
         Dim Ki As Double = 0
-        If TrefTextBox.Text = "" Then
+        If Not IsNumeric(TrefTextBox.Text) Then
             MsgBox("Please enter a refenrece temperature in °C.", MsgBoxStyle.Question)
         Else
             Tref = CDbl(TrefTextBox.Text)
-            If DT50TextBox.Text = "" Then
+            If Not IsNumeric(DT50TextBox.Text) Then
                 MsgBox("Please enter a half-life at reference temparature (DT50ref) as input for calculation of transformation rate.", MsgBoxStyle.Question)
             Else
                 Ki = CDbl(DT50TextBox.Text)
@@ -28,8 +28,12 @@ Public Class Transformation
     End Sub
 
     Private Sub InsertButton_Click(sender As Object, e As EventArgs) Handles InsertButton.Click
-        ' Stored as text rounded to three decimals, so 0.06931 becomes "0.069".
-        MainForm.ParameterDataGridView.Item("Val", MainForm.FindIndex("CofRatTra")).Value = CDbl(k_tTextBox.Text).ToString("0.000")
+        ' Stored as text in full, since a long half-life gives a rate far below 0.001.
+        If Not IsNumeric(k_tTextBox.Text) Then
+            MsgBox("Please calculate the transformation rate first.", MsgBoxStyle.Question)
+            Exit Sub
+        End If
+        MainForm.ParameterDataGridView.Item("Val", MainForm.FindIndex("CofRatTra")).Value = CDbl(k_tTextBox.Text).ToString
         Me.Close()
     End Sub
 

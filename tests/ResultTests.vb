@@ -39,6 +39,10 @@ Public Class ResultTests
                    Assert.Equal("", lines(daily + 72))
                    ' One-sided P(T > 2) with 10 degrees of freedom
                    Assert.Equal(0.0367, PerformTtest(2, 1, 10), 4)
+                   ' A replicate of the first point counts, in arrays as long as the series.
+                   Dim replicated As New Statisics({4.0, 6, 8, 3}, {4.0, 6, 8, 3}, 4) With {.TimeData = {0.0, 0, 1, 2}}
+                   Assert.Equal(1, replicated.NumReplicates)
+                   Assert.Equal(2, replicated.DegreeOfFreedom(1))
                End Sub)
     End Sub
 
