@@ -121,7 +121,7 @@ Module Module1
 
         ' Returns {index, value} of the smallest entry in Startindex..Endindex inclusive. The
         ' index is stored as a Double, and ties keep the first.
-        Dim einheit(1) As Double
+        Dim Minimumarray(1) As Double
         Dim x, y As Double
         Dim i As Integer
 
@@ -133,9 +133,9 @@ Module Module1
                 y = Data(i)
             End If
         Next
-        einheit(0) = x
-        einheit(1) = y
-        Minimum = einheit
+        Minimumarray(0) = x
+        Minimumarray(1) = y
+        Minimum = Minimumarray
 
     End Function
     '========================================================='
@@ -391,8 +391,6 @@ Module Module1
             s2 = s1
         End If
 
-        n = Len(s2)
-
         Stil = s2
 
     End Function
@@ -476,7 +474,6 @@ Module Module1
         Dim stats As New Statisics(expValues, calValues, n_data)
         stats.TimeData = Time
 
-        DF = CInt(stats.DegreeOfFreedom(NumActParam))
         TDF = CInt(stats.TotalDegreeOfFreedom(NumActParam))
 
         If calibration = True Then
@@ -507,7 +504,6 @@ Module Module1
                 ReportBuilder.AppendLine("Parameter uncertainty")
 
                 'Calculating standard error of parameters'
-                ReDim Covariance(11)
                 ' Covariance(j) is indexed by grid row, so the parameter grid rows must follow the
                 ' fixed parameter order of the Jacobian columns.
                 Covariance = EstimateCovariance()
@@ -571,7 +567,7 @@ Module Module1
 
         ' Degrees of freedom for the evaluation: observations of both series, minus their
         ' replicates, minus the number of fitted parameters.
-        DF = CInt(masStatComplete.Number - masStatComplete.NumReplicates + (liqStatComplete.Number - liqStatComplete.NumReplicates) - NumActParam)
+        DF = masStatComplete.Number - masStatComplete.NumReplicates + (liqStatComplete.Number - liqStatComplete.NumReplicates) - NumActParam
 
         '======================================================================================'
         ReportBuilder.AppendLine(vbTab + "Complete Data Set")
@@ -836,24 +832,23 @@ Module Module1
     Public Function Freundlich(ByVal Mas As Double, ByVal MasSol As Double, ByVal VolLiq As Double, ByVal CofFreEql As Double, ByVal ConLiqRef As Double, ByVal ExpFre As Double) As Double
 
         Dim accurate As Double = 1.0E-04                 'Zug. Genauigkeit"
-        Dim result As Double
-        Dim gess As Double
-        Dim MasAds As Double
-        Dim MasAds_0 As Double
+        Dim guess As Double
+        Dim KdGuess As Double
+        Dim previousGuess As Double
 
-        gess = ConLiqRef
-        ' MasAds_0 starts at 0, so the loop runs at least once unless the start guess is zero, in
-        ' which case 0 is returned at once. It stops when the relative change is at most 1e-4.
-        Do Until (Abs(gess - MasAds_0) <= accurate * Abs(gess))
-            MasAds_0 = gess
+        guess = ConLiqRef
+        ' previousGuess starts at 0, so the loop runs at least once unless the start guess is
+        ' zero, in which case 0 is returned at once. It stops when the relative change is at most
+        ' 1e-4.
+        Do Until (Abs(guess - previousGuess) <= accurate * Abs(guess))
+            previousGuess = guess
             ' The floor of 1e-30 keeps a zero guess from being raised to a negative power when
             ' ExpFre is below 1.
-            MasAds = CofFreEql * ConLiqRef ^ (1 - ExpFre) * (Math.Max(gess, 1.0E-30) ^ (ExpFre - 1))
-            gess = Mas / (VolLiq + MasSol * MasAds)
+            KdGuess = CofFreEql * ConLiqRef ^ (1 - ExpFre) * (Math.Max(guess, 1.0E-30) ^ (ExpFre - 1))
+            guess = Mas / (VolLiq + MasSol * KdGuess)
         Loop
-        result = gess
 
-        Return result
+        Return guess
 
     End Function
     Public Function ReplaceSpaces(ByVal a As String) As String
@@ -931,26 +926,26 @@ Module Module1
         ' degrees of freedom, so DF must lie in 0..100. A ratio at or above 20 uses the last row.
         ' A zero or negative ratio returns -9 as a marker.
         Dim Prob1, Prob2, Prob As Double
-        Dim Range As Double
+        Dim tValue As Double
         Prob = 0
 
         Prob1 = 0
         Prob2 = 0
 
-        Range = Paramval / SE
-        If Range < 20 And Range > 0 Then
+        tValue = Paramval / SE
+        If tValue < 20 And tValue > 0 Then
             ' Int takes the row at or below t, and the rest of t * 100 weighs the next row.
             ' Example: t = 2.347 reads rows 234 and 235 and takes 0.7 of the step between them.
-            Prob1 = tTable(Int(Range * 100), DF)
-            Prob2 = tTable(Int(Range * 100) + 1, DF)
-            Prob = Prob1 + (Prob2 - Prob1) * (Range * 100 - Int(Range * 100))
+            Prob1 = tTable(Int(tValue * 100), DF)
+            Prob2 = tTable(Int(tValue * 100) + 1, DF)
+            Prob = Prob1 + (Prob2 - Prob1) * (tValue * 100 - Int(tValue * 100))
 
         Else
-            If Range > 0 Then
+            If tValue > 0 Then
                 Prob = tTable(2000, DF)
             End If
-            If Range <= 0 Then
-                Prob = "-9"
+            If tValue <= 0 Then
+                Prob = -9
             End If
 
         End If
@@ -966,11 +961,8 @@ Module Module1
         Dim T1 As Double = 293.15                       'in Kelvin
         TRef += 273.15
         Dim R As Double = 8.31432                       'in J (mol K)
-        Dim ExpT As Double = 0
 
-        ExpT = Math.Exp(-(Ea * 1000 / R) * ((1 / T1) - (1 / TRef)))
-
-        ArrheniusFactor = ExpT
+        ArrheniusFactor = Math.Exp(-(Ea * 1000 / R) * ((1 / T1) - (1 / TRef)))
 
     End Function
 
@@ -983,7 +975,7 @@ Module Module1
         ' EstimateCovariance then reports standard errors of 0.
         Dim MatrixResult(dimMatrix - 1, dimMatrix - 1) As Double
         Dim Value As Double = 0
-        Dim Run As Double = 0
+        Dim PivotProduct As Double = 0
         Dim MatrixX(dimMatrix - 1, 2 * dimMatrix - 1) As Double
 
         For i As Integer = 0 To (dimMatrix - 1)
@@ -1022,12 +1014,12 @@ Module Module1
             Next j
         Next
 
-        Run = 1
+        PivotProduct = 1
         For i As Integer = 0 To (dimMatrix - 1)
-            Run = Run * MatrixX(i, i)
+            PivotProduct = PivotProduct * MatrixX(i, i)
         Next
 
-        If Run = 0 Then
+        If PivotProduct = 0 Then
             Return (MatrixResult)
         Else
 
@@ -1076,15 +1068,13 @@ Module Module1
         ' not filled here. CDbl parses with the current culture's decimal separator. More than
         ' 2000 data lines or 101 columns exceed tTable.
         Dim myStreamReader As System.IO.StreamReader
-        Dim message_t_table As String
+        Dim tTablePath As String
 
-        message_t_table = ""
-
-        message_t_table = System.IO.Path.GetDirectoryName(Application.ExecutablePath) + "\Statistics\t-Table.txt"
-        myStreamReader = New System.IO.StreamReader(message_t_table)
+        tTablePath = System.IO.Path.GetDirectoryName(Application.ExecutablePath) + "\Statistics\t-Table.txt"
+        myStreamReader = New System.IO.StreamReader(tTablePath)
 
         Dim tmp As String = ""
-        Dim message As String
+        Dim tLine As String
         Dim tArray As New ArrayList
 
         Do
@@ -1096,14 +1086,12 @@ Module Module1
         Loop Until tmp Is Nothing
         myStreamReader.Close()
 
-        message = ""
-
         For i As Integer = 1 To tArray.Count - 1
 
-            message = tArray(i)
-            Dim tArray2 As String() = message.Split(New Char() {vbTab})
-            For j As Integer = 0 To tArray2.Length - 1
-                tTable(i, j) = CDbl(tArray2(j))
+            tLine = tArray(i)
+            Dim tValues As String() = tLine.Split(New Char() {vbTab})
+            For j As Integer = 0 To tValues.Length - 1
+                tTable(i, j) = CDbl(tValues(j))
             Next
         Next
 
@@ -1120,9 +1108,7 @@ Module Module1
         ' h = 0.1 and runs at 99.9 and 100.1. A parameter of zero gives h = 0, so its column
         ' becomes NaN or infinite. Columns 0 to 10 are always written, so NumParam must be at
         ' least 11.
-        Dim messarea(2 * num_exp) As Double
-        Dim j2, deltaX As Double, i As Integer, n As Integer
-        Dim dummy As Object
+        Dim BaseValue, deltaX As Double, i As Integer, n As Integer
         Dim matarray(num_exp, 1, 1) As Double
 
         ' ReDim without Preserve clears any previous Jacobian.
@@ -1131,16 +1117,16 @@ Module Module1
         ReDim Jacobian(num_exp, NumParam - 1)
 
         'M_0
-        j2 = MasIni
-        dummy = 0.001 * j2
-        MasIni = j2 - dummy
+        BaseValue = MasIni
+        deltaX = 0.001 * BaseValue
+        MasIni = BaseValue - deltaX
         Call RunModel()
 
         For i = 0 To num_exp
             matarray(i, 0, 0) = exp_cal_mas(i)
             matarray(i, 1, 0) = exp_cal_liq(i)
         Next
-        MasIni = j2 + dummy
+        MasIni = BaseValue + deltaX
         Call RunModel()
         For i = 0 To num_exp
             matarray(i, 0, 1) = exp_cal_mas(i)
@@ -1148,93 +1134,93 @@ Module Module1
         Next
         ' Each parameter is restored before the next one is shifted, so every column is taken
         ' around the same base point.
-        MasIni = j2
+        MasIni = BaseValue
         For i = 0 To num_exp
-            MasJacobian(i, 0) = (matarray(i, 0, 1) - matarray(i, 0, 0)) / (2 * dummy)
-            LiqJacobian(i, 0) = (matarray(i, 1, 1) - matarray(i, 1, 0)) / (2 * dummy)
+            MasJacobian(i, 0) = (matarray(i, 0, 1) - matarray(i, 0, 0)) / (2 * deltaX)
+            LiqJacobian(i, 0) = (matarray(i, 1, 1) - matarray(i, 1, 0)) / (2 * deltaX)
         Next
 
         'MAS SOL
-        j2 = MasSol
-        dummy = 0.001 * j2
-        MasSol = j2 - dummy
+        BaseValue = MasSol
+        deltaX = 0.001 * BaseValue
+        MasSol = BaseValue - deltaX
         Call RunModel()
         For i = 0 To num_exp
 
             matarray(i, 0, 0) = exp_cal_mas(i)
             matarray(i, 1, 0) = exp_cal_liq(i)
         Next
-        MasSol = j2 + dummy
+        MasSol = BaseValue + deltaX
         Call RunModel()
         For i = 0 To num_exp
 
             matarray(i, 0, 1) = exp_cal_mas(i)
             matarray(i, 1, 1) = exp_cal_liq(i)
         Next
-        MasSol = j2
+        MasSol = BaseValue
         For i = 0 To num_exp
-            MasJacobian(i, 1) = (matarray(i, 0, 1) - matarray(i, 0, 0)) / (2 * dummy)
-            LiqJacobian(i, 1) = (matarray(i, 1, 1) - matarray(i, 1, 0)) / (2 * dummy)
+            MasJacobian(i, 1) = (matarray(i, 0, 1) - matarray(i, 0, 0)) / (2 * deltaX)
+            LiqJacobian(i, 1) = (matarray(i, 1, 1) - matarray(i, 1, 0)) / (2 * deltaX)
         Next
 
         'VOL LIQ SOL
-        j2 = VolLiqSol
-        dummy = 0.001 * j2
-        VolLiqSol = j2 - dummy
+        BaseValue = VolLiqSol
+        deltaX = 0.001 * BaseValue
+        VolLiqSol = BaseValue - deltaX
         Call RunModel()
         For i = 0 To num_exp
 
             matarray(i, 0, 0) = exp_cal_mas(i)
             matarray(i, 1, 0) = exp_cal_liq(i)
         Next
-        VolLiqSol = j2 + dummy
+        VolLiqSol = BaseValue + deltaX
         Call RunModel()
         For i = 0 To num_exp
 
             matarray(i, 0, 1) = exp_cal_mas(i)
             matarray(i, 1, 1) = exp_cal_liq(i)
         Next
-        VolLiqSol = j2
+        VolLiqSol = BaseValue
         For i = 0 To num_exp
-            MasJacobian(i, 2) = (matarray(i, 0, 1) - matarray(i, 0, 0)) / (2 * dummy)
-            LiqJacobian(i, 2) = (matarray(i, 1, 1) - matarray(i, 1, 0)) / (2 * dummy)
+            MasJacobian(i, 2) = (matarray(i, 0, 1) - matarray(i, 0, 0)) / (2 * deltaX)
+            LiqJacobian(i, 2) = (matarray(i, 1, 1) - matarray(i, 1, 0)) / (2 * deltaX)
         Next
 
         'VOL LIQ ADD
-        j2 = VolLiqAdd
-        dummy = 0.001 * j2
-        VolLiqAdd = j2 - dummy
+        BaseValue = VolLiqAdd
+        deltaX = 0.001 * BaseValue
+        VolLiqAdd = BaseValue - deltaX
         Call RunModel()
         For i = 0 To num_exp
 
             matarray(i, 0, 0) = exp_cal_mas(i)
             matarray(i, 1, 0) = exp_cal_liq(i)
         Next
-        VolLiqAdd = j2 + dummy
+        VolLiqAdd = BaseValue + deltaX
         Call RunModel()
         For i = 0 To num_exp
 
             matarray(i, 0, 1) = exp_cal_mas(i)
             matarray(i, 1, 1) = exp_cal_liq(i)
         Next
-        VolLiqAdd = j2
+        VolLiqAdd = BaseValue
         For i = 0 To num_exp
-            MasJacobian(i, 3) = (matarray(i, 0, 1) - matarray(i, 0, 0)) / (2 * dummy)
-            LiqJacobian(i, 3) = (matarray(i, 1, 1) - matarray(i, 1, 0)) / (2 * dummy)
+            MasJacobian(i, 3) = (matarray(i, 0, 1) - matarray(i, 0, 0)) / (2 * deltaX)
+            LiqJacobian(i, 3) = (matarray(i, 1, 1) - matarray(i, 1, 0)) / (2 * deltaX)
 
         Next
 
         'cont_OC
-        j2 = CntOm
-        dummy = 0.001 * j2
-        CntOm = j2 - dummy
+        BaseValue = CntOm
+        deltaX = 0.001 * BaseValue
+        CntOm = BaseValue - deltaX
         Call RunModel()
         For i = 0 To num_exp
 
             matarray(i, 0, 0) = exp_cal_mas(i)
             matarray(i, 1, 0) = exp_cal_liq(i)
         Next
-        CntOm = j2 + dummy
+        CntOm = BaseValue + deltaX
         Call RunModel()
         For i = 0 To num_exp
 
@@ -1242,149 +1228,149 @@ Module Module1
             matarray(i, 1, 1) = exp_cal_liq(i)
         Next
         Call RunModel()
-        CntOm = j2
+        CntOm = BaseValue
         For i = 0 To num_exp
-            MasJacobian(i, 4) = (matarray(i, 0, 1) - matarray(i, 0, 0)) / (2 * dummy)
-            LiqJacobian(i, 4) = (matarray(i, 1, 1) - matarray(i, 1, 0)) / (2 * dummy)
+            MasJacobian(i, 4) = (matarray(i, 0, 1) - matarray(i, 0, 0)) / (2 * deltaX)
+            LiqJacobian(i, 4) = (matarray(i, 1, 1) - matarray(i, 1, 0)) / (2 * deltaX)
         Next
 
         'c_LR
-        j2 = ConLiqRef
-        dummy = 0.001 * j2
-        ConLiqRef = j2 - dummy
+        BaseValue = ConLiqRef
+        deltaX = 0.001 * BaseValue
+        ConLiqRef = BaseValue - deltaX
         Call RunModel()
         For i = 0 To num_exp
 
             matarray(i, 0, 0) = exp_cal_mas(i)
             matarray(i, 1, 0) = exp_cal_liq(i)
         Next
-        ConLiqRef = j2 + dummy
+        ConLiqRef = BaseValue + deltaX
         Call RunModel()
         For i = 0 To num_exp
 
             matarray(i, 0, 1) = exp_cal_mas(i)
             matarray(i, 1, 1) = exp_cal_liq(i)
         Next
-        ConLiqRef = j2
+        ConLiqRef = BaseValue
         For i = 0 To num_exp
-            MasJacobian(i, 5) = (matarray(i, 0, 1) - matarray(i, 0, 0)) / (2 * dummy)
-            LiqJacobian(i, 5) = (matarray(i, 1, 1) - matarray(i, 1, 0)) / (2 * dummy)
+            MasJacobian(i, 5) = (matarray(i, 0, 1) - matarray(i, 0, 0)) / (2 * deltaX)
+            LiqJacobian(i, 5) = (matarray(i, 1, 1) - matarray(i, 1, 0)) / (2 * deltaX)
 
         Next
 
         'ExpFre
-        j2 = ExpFre
-        dummy = 0.001 * j2
-        ExpFre = j2 - dummy
+        BaseValue = ExpFre
+        deltaX = 0.001 * BaseValue
+        ExpFre = BaseValue - deltaX
         Call RunModel()
         For i = 0 To num_exp
 
             matarray(i, 0, 0) = exp_cal_mas(i)
             matarray(i, 1, 0) = exp_cal_liq(i)
         Next
-        ExpFre = j2 + dummy
+        ExpFre = BaseValue + deltaX
         Call RunModel()
         For i = 0 To num_exp
 
             matarray(i, 0, 1) = exp_cal_mas(i)
             matarray(i, 1, 1) = exp_cal_liq(i)
         Next
-        ExpFre = j2
+        ExpFre = BaseValue
         For i = 0 To num_exp
-            MasJacobian(i, 6) = (matarray(i, 0, 1) - matarray(i, 0, 0)) / (2 * dummy)
-            LiqJacobian(i, 6) = (matarray(i, 1, 1) - matarray(i, 1, 0)) / (2 * dummy)
+            MasJacobian(i, 6) = (matarray(i, 0, 1) - matarray(i, 0, 0)) / (2 * deltaX)
+            LiqJacobian(i, 6) = (matarray(i, 1, 1) - matarray(i, 1, 0)) / (2 * deltaX)
         Next
 
         'KOC_EQ
-        j2 = KomEql
-        dummy = 0.001 * j2
-        KomEql = j2 - dummy
+        BaseValue = KomEql
+        deltaX = 0.001 * BaseValue
+        KomEql = BaseValue - deltaX
         Call RunModel()
         For i = 0 To num_exp
 
             matarray(i, 0, 0) = exp_cal_mas(i)
             matarray(i, 1, 0) = exp_cal_liq(i)
         Next
-        KomEql = j2 + dummy
+        KomEql = BaseValue + deltaX
         Call RunModel()
         For i = 0 To num_exp
 
             matarray(i, 0, 1) = exp_cal_mas(i)
             matarray(i, 1, 1) = exp_cal_liq(i)
         Next
-        KomEql = j2
+        KomEql = BaseValue
         For i = 0 To num_exp
-            MasJacobian(i, 7) = (matarray(i, 0, 1) - matarray(i, 0, 0)) / (2 * dummy)
-            LiqJacobian(i, 7) = (matarray(i, 1, 1) - matarray(i, 1, 0)) / (2 * dummy)
+            MasJacobian(i, 7) = (matarray(i, 0, 1) - matarray(i, 0, 0)) / (2 * deltaX)
+            LiqJacobian(i, 7) = (matarray(i, 1, 1) - matarray(i, 1, 0)) / (2 * deltaX)
         Next
 
         'f_NEQ
-        j2 = FacSorNeqEql
-        dummy = 0.001 * j2
-        FacSorNeqEql = j2 - dummy
+        BaseValue = FacSorNeqEql
+        deltaX = 0.001 * BaseValue
+        FacSorNeqEql = BaseValue - deltaX
         Call RunModel()
         For i = 0 To num_exp
 
             matarray(i, 0, 0) = exp_cal_mas(i)
             matarray(i, 1, 0) = exp_cal_liq(i)
         Next
-        FacSorNeqEql = j2 + dummy
+        FacSorNeqEql = BaseValue + deltaX
         Call RunModel()
         For i = 0 To num_exp
 
             matarray(i, 0, 1) = exp_cal_mas(i)
             matarray(i, 1, 1) = exp_cal_liq(i)
         Next
-        FacSorNeqEql = j2
+        FacSorNeqEql = BaseValue
         For i = 0 To num_exp
-            MasJacobian(i, 8) = (matarray(i, 0, 1) - matarray(i, 0, 0)) / (2 * dummy)
-            LiqJacobian(i, 8) = (matarray(i, 1, 1) - matarray(i, 1, 0)) / (2 * dummy)
+            MasJacobian(i, 8) = (matarray(i, 0, 1) - matarray(i, 0, 0)) / (2 * deltaX)
+            LiqJacobian(i, 8) = (matarray(i, 1, 1) - matarray(i, 1, 0)) / (2 * deltaX)
         Next
 
         'k_des
-        j2 = CofRatDes
-        dummy = 0.001 * j2
-        CofRatDes = j2 - dummy
+        BaseValue = CofRatDes
+        deltaX = 0.001 * BaseValue
+        CofRatDes = BaseValue - deltaX
         Call RunModel()
         For i = 0 To num_exp
 
             matarray(i, 0, 0) = exp_cal_mas(i)
             matarray(i, 1, 0) = exp_cal_liq(i)
         Next
-        CofRatDes = j2 + dummy
+        CofRatDes = BaseValue + deltaX
         Call RunModel()
         For i = 0 To num_exp
 
             matarray(i, 0, 1) = exp_cal_mas(i)
             matarray(i, 1, 1) = exp_cal_liq(i)
         Next
-        CofRatDes = j2
+        CofRatDes = BaseValue
         For i = 0 To num_exp
-            MasJacobian(i, 9) = (matarray(i, 0, 1) - matarray(i, 0, 0)) / (2 * dummy)
-            LiqJacobian(i, 9) = (matarray(i, 1, 1) - matarray(i, 1, 0)) / (2 * dummy)
+            MasJacobian(i, 9) = (matarray(i, 0, 1) - matarray(i, 0, 0)) / (2 * deltaX)
+            LiqJacobian(i, 9) = (matarray(i, 1, 1) - matarray(i, 1, 0)) / (2 * deltaX)
         Next
 
         'DT50_EQ
-        j2 = DT50ref
-        dummy = 0.001 * j2
-        DT50ref = j2 - dummy
+        BaseValue = DT50ref
+        deltaX = 0.001 * BaseValue
+        DT50ref = BaseValue - deltaX
         Call RunModel()
         For i = 0 To num_exp
 
             matarray(i, 0, 0) = exp_cal_mas(i)
             matarray(i, 1, 0) = exp_cal_liq(i)
         Next
-        DT50ref = j2 + dummy
+        DT50ref = BaseValue + deltaX
         Call RunModel()
         For i = 0 To num_exp
 
             matarray(i, 0, 1) = exp_cal_mas(i)
             matarray(i, 1, 1) = exp_cal_liq(i)
         Next
-        DT50ref = j2
+        DT50ref = BaseValue
         For i = 0 To num_exp
-            MasJacobian(i, 10) = (matarray(i, 0, 1) - matarray(i, 0, 0)) / (2 * dummy)
-            LiqJacobian(i, 10) = (matarray(i, 1, 1) - matarray(i, 1, 0)) / (2 * dummy)
+            MasJacobian(i, 10) = (matarray(i, 0, 1) - matarray(i, 0, 0)) / (2 * deltaX)
+            LiqJacobian(i, 10) = (matarray(i, 1, 1) - matarray(i, 1, 0)) / (2 * deltaX)
         Next
 
         'Booking the Results back in a variable'
@@ -1443,10 +1429,8 @@ Module Module1
             Error_ref(num_exp + i + 1) = Math.Sqrt(liq_weights(i)) * exp_cal_liq(i)
         Next
 
-        c = 0
         Dim stats As New Statisics(messarea, Error_ref, nofact)
         stats.TimeData = Time
-        Dim DF As Integer = CInt(stats.DegreeOfFreedom(NumActParam))
         c = stats.MeanSquaredError(messarea, Error_ref, nofact)
 
         Dim covar(dim_c) As Double
