@@ -22,11 +22,8 @@ Public Class Statisics
         NumberValue = NumberValues
     End Sub
     Function Mean(ByVal Data() As Double, ByVal NumberData As Integer) As Double
-        Dim mean_xy As Double = 0
-
         ' A count of zero gives 0/0, which is NaN for Double rather than an exception.
-        mean_xy = Sum(Data, NumberData) / NumberData
-        Return mean_xy
+        Return Sum(Data, NumberData) / NumberData
     End Function
 
     Function Maximum(ByVal Data() As Double, ByVal Startindex As Integer, ByVal Endindex As Integer) As Double()
@@ -92,29 +89,17 @@ Public Class Statisics
         Return sum_xy
     End Function
     Function MeanSquaredError(ByVal Data1() As Double, ByVal Data2() As Double, ByVal NumberData As Integer) As Double
-        Dim mse As Double = 0
-
-        mse = QuadraticDeviation(Data1, Data2, NumberData) / NumberData
-
-        Return mse
+        Return QuadraticDeviation(Data1, Data2, NumberData) / NumberData
     End Function
     Function ScaledTotalError() As Double
-        Dim ste As Double = 0
-
         ' Sum of absolute deviations over the sum of observations. Example: observed (10, 20),
         ' calculated (12, 18) gives 4 / 30 = 0.133.
-        ste = AbsoluteDeviation(ObservedValue, CalculatedValue, NumberValue) / Sum(ObservedValue, NumberValue)
-
-        Return ste
+        Return AbsoluteDeviation(ObservedValue, CalculatedValue, NumberValue) / Sum(ObservedValue, NumberValue)
     End Function
 
     Function ScaledRootMeanSquaredError() As Double
-        Dim srmse As Double = 0
-
         ' Root mean squared error over the observed mean. Same example: sqrt(8 / 2) / 15 = 0.133.
-        srmse = Math.Sqrt(QuadraticDeviation(CalculatedValue, ObservedValue, NumberValue) / NumberValue) / Mean(ObservedValue, NumberValue)
-
-        Return srmse
+        Return Math.Sqrt(QuadraticDeviation(CalculatedValue, ObservedValue, NumberValue) / NumberValue) / Mean(ObservedValue, NumberValue)
     End Function
 
     Function AbsoluteRelativeDeviation(ByVal Data1() As Double, ByVal Data2() As Double, ByVal NumberData As Integer) As Double
@@ -127,17 +112,13 @@ Public Class Statisics
         Return sum_xy
     End Function
     Function ModelEfficiency() As Double
-        Dim moef As Double = 0
-
         ' 1 means a perfect fit, 0 means no better than the observed mean, and the value can be
         ' negative. Example: observed (10, 20) has a total sum of squares of 50; a squared
         ' deviation of 8 gives 0.84.
-        moef = 1 - QuadraticDeviation(CalculatedValue, ObservedValue, NumberValue) / TotalSumSquares(ObservedValue, NumberValue)
-        Return moef
+        Return 1 - QuadraticDeviation(CalculatedValue, ObservedValue, NumberValue) / TotalSumSquares(ObservedValue, NumberValue)
     End Function
 
     Function RSquare() As Double
-        Dim rsq As Double = 0
         Dim stotal As Double = 0
         Dim si As Integer
 
@@ -148,9 +129,7 @@ Public Class Statisics
         Next
         ' Squared Pearson correlation, so a calculated series that is a linear transform of the
         ' observations, such as twice each value, still scores 1.
-        rsq = (stotal / (Math.Sqrt(TotalSumSquares(ObservedValue, NumberValue) * TotalSumSquares(CalculatedValue, NumberValue)))) ^ 2
-
-        Return rsq
+        Return (stotal / (Math.Sqrt(TotalSumSquares(ObservedValue, NumberValue) * TotalSumSquares(CalculatedValue, NumberValue)))) ^ 2
     End Function
 
     Function TotalSumSquares(ByVal Data() As Double, ByVal NumberData As Integer) As Double
@@ -314,25 +293,17 @@ Public Class Statisics
         'DWD Software
         'Berechnung einer Modellabweichung von der der Standartabweichung des beobachteten Wertes, die durch die Freiheitsgrade geteilt wird
         'möglicherweise anders oder unsicherere Berechnung, da Chi2 sich nur auf  den mittleren Fehler bezieht
-        Dim ChiSquare As Double
-
-        ChiSquare = 0
-
         ' Example: observed mean 50, squared deviation sum 9.6, two degrees of freedom: 2 *
         ' sqrt(9.6 / 5.99146455) = 2.53 percent. With zero degrees the table gives -99 and
         ' Math.Sqrt returns NaN; above 57 it gives 0 and the result is infinite.
-        ChiSquare = (100 / Mean(ObservedValue, NumberValue)) * Math.Sqrt(QuadraticDeviation(CalculatedValue, ObservedValue, NumberValue) / ChiQuadratTabelle(DegreeFreedom))
-
-        Return ChiSquare
+        Return (100 / Mean(ObservedValue, NumberValue)) * Math.Sqrt(QuadraticDeviation(CalculatedValue, ObservedValue, NumberValue) / ChiQuadratTabelle(DegreeFreedom))
     End Function
 
     Function WeightedChiSquareModelError(ByVal DegreeFreedom As Integer) As Double
         'Nach Eckstein (2017) gilt als Varianz der Messungen n.(vi/mi)^2, wobei v die Varianz und m der Mittelwert ist
 
-        Dim ChiSquare As Double
         Dim QuadraticSum As Double
 
-        ChiSquare = 0
         QuadraticSum = 0
 
         For i = 0 To NumberValue - 1
@@ -345,9 +316,7 @@ Public Class Statisics
             End If
         Next
 
-        ChiSquare = 100 * Math.Sqrt(QuadraticSum / ChiQuadratTabelle(DegreeFreedom))
-
-        Return ChiSquare
+        Return 100 * Math.Sqrt(QuadraticSum / ChiQuadratTabelle(DegreeFreedom))
     End Function
 
     Public Function DataToString() As System.Text.StringBuilder
@@ -409,12 +378,9 @@ Public Class Statisics
     End Property
 
     Function GrowthRate(ByVal timeindex_fix As Integer, ByVal timeindex_interest As Integer, ByVal TimePointData() As Double, ByVal Data() As Double) As Double
-        Dim g As Double = 0
-
         ' Slope of the logarithm between two time points. Example: 10 at time 0 and 20 at time 5
         ' give ln 2 / 5 = 0.1386. Both values must be positive and the two times must differ.
-        g = (Math.Log(Data(timeindex_interest)) - Math.Log(Data(timeindex_fix))) / (TimePointData(timeindex_interest) - TimePointData(timeindex_fix))
-        Return g
+        Return (Math.Log(Data(timeindex_interest)) - Math.Log(Data(timeindex_fix))) / (TimePointData(timeindex_interest) - TimePointData(timeindex_fix))
     End Function
 
     Public Function ChiQuadratTabelle(ByVal DegreeeofFreedom As Integer) As Double
@@ -546,16 +512,12 @@ Public Class Statisics
     End Function
 
     Function TotalDegreeOfFreedom(ByVal num_active As Integer) 'Data from different experiments may have been combined
-        Dim NumberDegrees As Integer = 0
         ' Observations minus fitted parameters, floored at zero; unlike DegreeOfFreedom,
         ' replicates are not subtracted.
-        NumberDegrees = Math.Max(0, NumberValue - num_active)
-
-        Return NumberDegrees
+        Return Math.Max(0, NumberValue - num_active)
     End Function
 
     Function DegreeOfFreedom(ByVal num_active As Integer)
-        Dim NumberDegrees As Integer = 0
         Dim temp(NumberValue) As Double
         Dim NumberReplicate_temp As Integer
 
@@ -580,8 +542,7 @@ Public Class Statisics
         Next
 
         ' Example: 10 points, 3 active parameters and 2 replicates give 5.
-        NumberDegrees = Math.Max(0, NumberValue - num_active - NumberReplicate_temp)
-        DegreeOfFreedom = NumberDegrees
+        DegreeOfFreedom = Math.Max(0, NumberValue - num_active - NumberReplicate_temp)
     End Function
 
     Function NumReplicates() As Integer
@@ -612,44 +573,44 @@ Public Class Statisics
         Dim cleantime(NumberValue) As Double
         Dim cleanobs(NumberValue) As Double
         Dim cleancalc(NumberValue) As Double
-        Dim ii As Integer
-        Dim iii As Integer
+        Dim cleanindex As Integer
+        Dim groupcount As Integer
         Dim cleannum As Integer
 
         ' TimeData must be sorted ascending: a point is kept only when its time is greater than
         ' the one before it, and the calculated value of the first point at each time is used.
-        ii = 1
+        cleanindex = 1
         cleantime(0) = TimeData(0)
         cleancalc(0) = CalculatedValue(0)
 
         For i = 1 To NumberValue - 1
             If TimeData(i) > TimeData(i - 1) Then
-                cleantime(ii) = TimeData(i)
-                cleancalc(ii) = CalculatedValue(i)
-                ii = ii + 1
+                cleantime(cleanindex) = TimeData(i)
+                cleancalc(cleanindex) = CalculatedValue(i)
+                cleanindex = cleanindex + 1
             End If
         Next
 
-        iii = 0
-        cleannum = ii
-        ii = 0
+        groupcount = 0
+        cleannum = cleanindex
+        cleanindex = 0
 
         For i = 0 To NumberValue - 1
 
-            If TimeData(i) = cleantime(ii) Then
-                cleanobs(ii) = cleanobs(ii) + ObservedValue(i)
-                iii = iii + 1
+            If TimeData(i) = cleantime(cleanindex) Then
+                cleanobs(cleanindex) = cleanobs(cleanindex) + ObservedValue(i)
+                groupcount = groupcount + 1
             Else
                 ' A time change closes the group: its sum becomes a mean, and stepping i back lets
                 ' the same point start the next group.
-                cleanobs(ii) = cleanobs(ii) / iii
-                ii = ii + 1
+                cleanobs(cleanindex) = cleanobs(cleanindex) / groupcount
+                cleanindex = cleanindex + 1
                 i = i - 1
-                iii = 0
+                groupcount = 0
             End If
         Next
         ' The last group never meets a time change inside the loop, so it is averaged here.
-        cleanobs(ii) = cleanobs(ii) / iii
+        cleanobs(cleanindex) = cleanobs(cleanindex) / groupcount
 
         ' Example: times (0, 1, 1, 2) with observations (4, 6, 8, 3) become times (0, 1, 2) with
         ' observations (4, 7, 3). DataName is not carried over.
