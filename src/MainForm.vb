@@ -1,6 +1,4 @@
 Imports System.Data.SQLite
-Imports System.Drawing.Drawing2D
-Imports System.Windows.Forms.VisualStyles.VisualStyleElement
 Imports System.Text
 Imports Microsoft.SolverFoundation.Solvers
 
@@ -285,8 +283,6 @@ Public Class MainForm
 
         exp_day = CInt(CDbl(ExpDataDGV.Item("Time", ExpDataDGV.Rows.Count - 2).Value))
 
-        Dim Nelder As Integer = 0
-
         If calibration Then
             ' With no parameter marked for fitting, the model runs once on the entered values.
             If NumActParam = 0 Then
@@ -405,21 +401,21 @@ Public Class MainForm
     ''' </summary>
     Public Function ReportHead() As StringBuilder
 
-        Dim sbDate As New StringBuilder()
+        Dim sbHead As New StringBuilder()
 
-        sbDate.AppendLine()
-        sbDate.AppendLine()
-        sbDate.AppendLine("SorpKin - Two-site aged sorption model")
-        sbDate.AppendLine("Kinitic sorption analysis (Leistra et al. 2001)")
-        sbDate.AppendLine(StartForm.Copyright.Text)
-        sbDate.AppendLine()
-        sbDate.AppendLine()
+        sbHead.AppendLine()
+        sbHead.AppendLine()
+        sbHead.AppendLine("SorpKin - Two-site aged sorption model")
+        sbHead.AppendLine("Kinitic sorption analysis (Leistra et al. 2001)")
+        sbHead.AppendLine(StartForm.Copyright.Text)
+        sbHead.AppendLine()
+        sbHead.AppendLine()
 
-        sbDate.AppendLine("Version:" + vbTab + StartForm.Version)
-        sbDate.AppendLine("Date of this report:" & vbTab & Date.Today.ToString("dd/MM/yyyy") & " " & Now.ToShortTimeString)
-        sbDate.AppendLine()
+        sbHead.AppendLine("Version:" + vbTab + StartForm.Version)
+        sbHead.AppendLine("Date of this report:" & vbTab & Date.Today.ToString("dd/MM/yyyy") & " " & Now.ToShortTimeString)
+        sbHead.AppendLine()
 
-        Return sbDate
+        Return sbHead
 
     End Function
 
@@ -669,7 +665,7 @@ Public Class MainForm
     ''' </summary>
     Public Function GetTopLeftSelectedCell(cells As DataGridViewSelectedCellCollection) As DataGridViewCell
         If IsNothing(cells) OrElse cells.Count <= 0 Then Return Nothing
-        Dim result = cells.Cast(Of DataGridViewCell).OrderBy(Function(c) c.RowIndex).ThenBy(Function(c) c.ColumnIndex).Select(Of DataGridViewCell)(Function(c) c).ToList()
+        Dim result = cells.Cast(Of DataGridViewCell).OrderBy(Function(c) c.RowIndex).ThenBy(Function(c) c.ColumnIndex).ToList()
         Return result(0)
     End Function
 
