@@ -36,12 +36,10 @@ Public Class DataBase
         End Try
 
         'Spaltenköpfe der Datenbank bestimmen
-        Dim counter As Integer = 0
         For Each ZeileObj As Object In myData.Rows
             ' Each name is bracket-quoted, and any "]" is stripped so it can't end the quote
             ' early. The order of rows in Parameter fixes the order of the parameter columns.
             Colnames += "[" & ZeileObj("Name").ToString.Replace("]", "") & "], "
-            counter += 1
         Next
         ' An empty Parameter table leaves Colnames empty, and Remove then throws, so this needs at
         ' least one parameter name.
@@ -65,7 +63,6 @@ Public Class DataBase
             SQLAdapt = New SQLiteDataAdapter
             myData.Clear()
             SQLConnexi.Open()
-            Dim commandstr As String = ""
             ' The parameter columns come after rowid, Date and Comment, so the copy loops below
             ' offset by 3.
             commandstr = "SELECT rowid, Date, Comment, " + Colnames + " FROM ParamDataBase"
@@ -217,8 +214,6 @@ Public Class DataBase
     Function SaveParam() As Boolean
         'Datenbank verbinden
         Dim SQLConnexi As New SQLite.SQLiteConnection("Data Source=" + dbsource)
-        Dim myBindingSource As BindingSource
-        myBindingSource = New BindingSource
 
         Try
             commandstr = "SELECT rowid, Comment, Date, " + Colnames + " FROM ParamDataBase"
@@ -227,7 +222,7 @@ Public Class DataBase
             ' The builder must exist before Update, because it supplies the insert and update
             ' commands the adapter otherwise lacks.
             Dim objSqlCmdBuilder As New SQLiteCommandBuilder(SQLAdapt)
-            Me.myBindingSource.EndEdit()
+            myBindingSource.EndEdit()
             SQLAdapt.Update(myData)
             MsgBox("All changes saved.")
             SaveParam = True
