@@ -3,11 +3,11 @@ Imports System.Data.SQLite
 Public Class ReleaseForm
 
 
-   Private Sub RichTextBox1_TextChanged(sender As Object, e As EventArgs) Handles ContactRichTextBox.TextChanged
+   Private Sub ContactRichTextBox_TextChanged(sender As Object, e As EventArgs) Handles ContactRichTextBox.TextChanged
 
    End Sub
 
-   Private Sub AboutForm_Load(sender As Object, e As EventArgs) Handles MyBase.Load
+   Private Sub ReleaseForm_Load(sender As Object, e As EventArgs) Handles MyBase.Load
 
 
       PictureBox1.Cursor = Cursors.Hand

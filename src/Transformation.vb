@@ -6,7 +6,7 @@ Public Class Transformation
 
     Private Sub CalButton_Click(sender As Object, e As EventArgs) Handles CalButton.Click
         Dim Tref As Double = 0
-        Dim Ki As Double = 0
+        Dim DT50 As Double = 0
         If Not IsNumeric(TrefTextBox.Text) Then
             MsgBox("Please enter a refenrece temperature in °C.", MsgBoxStyle.Question)
         Else
@@ -14,14 +14,14 @@ Public Class Transformation
             If Not IsNumeric(DT50TextBox.Text) Then
                 MsgBox("Please enter a half-life at reference temparature (DT50ref) as input for calculation of transformation rate.", MsgBoxStyle.Question)
             Else
-                Ki = CDbl(DT50TextBox.Text)
+                DT50 = CDbl(DT50TextBox.Text)
                 ' Zero is rejected as well, since the half-life divides ln 2 below.
-                If Ki <= 0 Then
+                If DT50 <= 0 Then
                     MsgBox("Please enter a positive half-life at reference temparature (DT50ref)", MsgBoxStyle.Question)
                 Else
                     ' First-order rate from half-life, k = ln 2 / DT50, scaled by
                     ' ArrheniusFactor(Tref); a DT50 of 10 gives 0.0693 before scaling.
-                    k_tTextBox.Text = (ArrheniusFactor(Tref) * Math.Log(2) / Ki).ToString
+                    k_tTextBox.Text = (ArrheniusFactor(Tref) * Math.Log(2) / DT50).ToString
                 End If
             End If
         End If
